@@ -1,0 +1,40 @@
+Public Class file_addresses
+    ''' <summary>
+    ''' Each array takes indices 0 to 10000, so it holds up to 10001 addresses.
+    ''' </summary>
+    Public to_mail(10000) As String
+    Public to_anzahl As Double
+    Public cc_mail(10000) As String
+    Public cc_anzahl As Double
+    Public bcc_mail(10000) As String
+    Public bcc_anzahl As Double
+
+    ''' <summary>
+    ''' typ selects the list only when it is exactly "to", "cc" or "bcc". Counts are never reset, so
+    ''' later calls append after earlier addresses.
+    ''' </summary>
+    Public Sub Mail_Adressen_einlesen(Dateiname_mailadresses As String, typ As String)
+        Dim file_input As String, Dateiname As String
+        file_input = Dateiname_mailadresses
+        Dateiname = FreeFile()
+
+        If System.IO.File.Exists(file_input) Then
+            FileOpen(Dateiname, file_input, OpenMode.Input)
+            Do
+                If typ = "to" Then
+                    to_mail(to_anzahl) = LineInput(Dateiname)
+                    to_anzahl = to_anzahl + 1
+                End If
+                If typ = "cc" Then
+                    cc_mail(cc_anzahl) = LineInput(Dateiname)
+                    cc_anzahl = cc_anzahl + 1
+                End If
+                If typ = "bcc" Then
+                    bcc_mail(bcc_anzahl) = LineInput(Dateiname)
+                    bcc_anzahl = bcc_anzahl + 1
+                End If
+            Loop While Not EOF(Dateiname)
+            FileClose(Dateiname)
+        End If
+    End Sub
+End Class
