@@ -20,7 +20,7 @@ Public Class file_addresses
 
         If System.IO.File.Exists(file_input) Then
             FileOpen(Dateiname, file_input, OpenMode.Input)
-            Do
+            Do While Not EOF(Dateiname) And (typ = "to" Or typ = "cc" Or typ = "bcc")
                 If typ = "to" Then
                     to_mail(to_anzahl) = LineInput(Dateiname)
                     to_anzahl = to_anzahl + 1
@@ -33,7 +33,7 @@ Public Class file_addresses
                     bcc_mail(bcc_anzahl) = LineInput(Dateiname)
                     bcc_anzahl = bcc_anzahl + 1
                 End If
-            Loop While Not EOF(Dateiname)
+            Loop
             FileClose(Dateiname)
         End If
     End Sub

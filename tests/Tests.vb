@@ -23,6 +23,7 @@ Public Class Tests
         Text.Body_Einlesen(Datei("eins" & vbLf & "zwei"))
         Assert.Equal(vbCrLf & "eins" & vbCrLf & "zwei", Text.Body_Text)
         Assert.Equal(2, Text.Body_Anzahl_Zeilen)
+        Text.Body_Einlesen(Datei(""))
         Text.Body_Einlesen("/no/such/body.txt")
         Assert.Equal(0, Text.Body_Anzahl_Zeilen)
     End Sub
@@ -34,6 +35,8 @@ Public Class Tests
         Adressen.Mail_Adressen_einlesen(Datei("c@x"), "cc")
         Adressen.Mail_Adressen_einlesen(Datei("d@x"), "bcc")
         Adressen.Mail_Adressen_einlesen(Datei("e@x"), "to")
+        Adressen.Mail_Adressen_einlesen(Datei(""), "cc")
+        Adressen.Mail_Adressen_einlesen(Datei("f@x"), "TO")
         Assert.Equal({"a@x", "b@x", "e@x"}, Adressen.to_mail.Take(Adressen.to_anzahl))
         Assert.Equal({"c@x"}, Adressen.cc_mail.Take(Adressen.cc_anzahl))
         Assert.Equal({"d@x"}, Adressen.bcc_mail.Take(Adressen.bcc_anzahl))
