@@ -14,27 +14,27 @@ Public Class file_addresses
     ''' later calls append after earlier addresses.
     ''' </summary>
     Public Sub Mail_Adressen_einlesen(Dateiname_mailadresses As String, typ As String)
-        Dim file_input As String, Dateiname As String
+        Dim file_input As String, Dateinummer As Integer
         file_input = Dateiname_mailadresses
-        Dateiname = FreeFile()
+        Dateinummer = FreeFile()
 
         If System.IO.File.Exists(file_input) Then
-            FileOpen(Dateiname, file_input, OpenMode.Input)
-            Do While Not EOF(Dateiname) And (typ = "to" Or typ = "cc" Or typ = "bcc")
+            FileOpen(Dateinummer, file_input, OpenMode.Input)
+            Do While Not EOF(Dateinummer) And (typ = "to" Or typ = "cc" Or typ = "bcc")
                 If typ = "to" Then
-                    to_mail(to_anzahl) = LineInput(Dateiname)
+                    to_mail(to_anzahl) = LineInput(Dateinummer)
                     to_anzahl = to_anzahl + 1
                 End If
                 If typ = "cc" Then
-                    cc_mail(cc_anzahl) = LineInput(Dateiname)
+                    cc_mail(cc_anzahl) = LineInput(Dateinummer)
                     cc_anzahl = cc_anzahl + 1
                 End If
                 If typ = "bcc" Then
-                    bcc_mail(bcc_anzahl) = LineInput(Dateiname)
+                    bcc_mail(bcc_anzahl) = LineInput(Dateinummer)
                     bcc_anzahl = bcc_anzahl + 1
                 End If
             Loop
-            FileClose(Dateiname)
+            FileClose(Dateinummer)
         End If
     End Sub
 End Class
